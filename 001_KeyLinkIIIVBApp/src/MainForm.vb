@@ -50,6 +50,7 @@ Partial Public Class MainForm
         ' green progress states rely on it.
         Application.VisualStyleState = System.Windows.Forms.VisualStyles.VisualStyleState.NoneEnabled
         Dim serialNo(5) As Byte
+        m_serialNo = serialNo
         Dim nSerialNumber As UInt32 = 0
 
         m_sAppTitle = Me.Text   'this is the default MainForm application name
@@ -174,8 +175,7 @@ Partial Public Class MainForm
                 End If
                 m_nSizeBytes = Dk.Serial.readKeySize(nError)
                 If m_Reader.m_bUniqueId Then
-                    ' This is the only place m_serialNo is filled. populateStatusTable indexes six
-                    ' bytes of it whenever m_bUniqueId is set.
+                    ' MainForm_Load starts m_serialNo as six zero bytes; a key's arrival rereads it.
                     m_serialNo = Dk.Serial.readSerialNumber(nError)
                 End If
             End If
