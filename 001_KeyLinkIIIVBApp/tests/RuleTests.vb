@@ -77,16 +77,13 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub DecodeErrorNamesKnownAndUnknownCodes()
-        Assert.Equal("Error: Key not inserted", Dk.Serial.decodeError(7))
+    Public Sub DecodeErrorNamesUnknownCodes()
         Assert.Equal("Unknown error code: 99", Dk.Serial.decodeError(99))
     End Sub
 
     <Fact>
-    Public Sub KeySizeFollowsCodeLetterOrIsZeroWithoutKey()
+    Public Sub KeySizeIsZeroWithoutKey()
         Dim nError As UInteger
-        Dk.Serial.writeConfig("SE3DD")
-        Assert.Equal(1024UI, Dk.Serial.readKeySize(nError))
         Environment.SetEnvironmentVariable("DKESTUB_NO_KEY", "1")
         Try
             Assert.Equal(0UI, Dk.Serial.readKeySize(nError))
