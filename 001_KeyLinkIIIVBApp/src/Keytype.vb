@@ -26,7 +26,7 @@ Public Class Keytype
 
     ''' <summary>
     ''' A type named "T" with families "A" and "B" gives "T (A, B)". The prefix changes to ", "
-    ''' after the first family.
+    ''' after the first family. With no families the header is the name alone.
     ''' </summary>
     Public Function getHeader() As String
         Dim sRetValue As String = m_sName
@@ -36,7 +36,7 @@ Public Class Keytype
             sRetValue &= family.sName
             sPrefix = ", "
         Next
-        sRetValue &= ")"
+        If m_families.Count > 0 Then sRetValue &= ")"
         Return sRetValue
     End Function
 

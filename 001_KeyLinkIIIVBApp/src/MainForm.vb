@@ -127,7 +127,7 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Presence is polled on every call, but firmware, config and key details are read only when
-    ''' the reader or key first appears.
+    ''' the reader or key first appears, and key details again after setConfig writes a new code.
     ''' </summary>
     Public Sub readSystemState()
         Dim bWasKeyIn As Boolean = False, sKeyColor As Color
@@ -175,7 +175,8 @@ Partial Public Class MainForm
                 End If
                 m_nSizeBytes = Dk.Serial.readKeySize(nError)
                 If m_Reader.m_bUniqueId Then
-                    ' MainForm_Load starts m_serialNo as six zero bytes; a key's arrival rereads it.
+                    ' MainForm_Load starts m_serialNo as six zero bytes; a key's arrival or a new
+                    ' code rereads it.
                     m_serialNo = Dk.Serial.readSerialNumber(nError)
                 End If
             End If
@@ -377,31 +378,32 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Parses each field in the base chosen by its Hex box. UInt32.Parse throws on empty or
-    ''' non-numeric text and on values above UInt32.MaxValue.
+    ''' Parses each field in the base chosen by its Hex box. Empty or non-numeric text, or a value
+    ''' above UInt32.MaxValue, leaves that field 0 and returns False.
     ''' </summary>
-    Public Sub readDataFields()
-        Dim sText As String, sMsg As String
+    Public Function readDataFields() As Boolean
+        Dim sText As String, sMsg As String, bParsed As Boolean
 
         m_nStartAddress = 0
         sText = textBox_StartAddress.Text
         If checkBox_HexStartAddress.Checked Then
-            m_nStartAddress = UInt32.Parse(sText, System.Globalization.NumberStyles.HexNumber)
+            bParsed = UInt32.TryParse(sText, System.Globalization.NumberStyles.HexNumber, Nothing, m_nStartAddress)
         Else
-            m_nStartAddress = UInt32.Parse(sText, System.Globalization.NumberStyles.Integer)
+            bParsed = UInt32.TryParse(sText, System.Globalization.NumberStyles.Integer, Nothing, m_nStartAddress)
         End If
 
         m_nByteCount = 0
         sText = textBox_ByteCount.Text
         If checkBox_HexByteCount.Checked Then
-            m_nByteCount = UInt32.Parse(sText, System.Globalization.NumberStyles.HexNumber)
+            bParsed = bParsed And UInt32.TryParse(sText, System.Globalization.NumberStyles.HexNumber, Nothing, m_nByteCount)
         Else
-            m_nByteCount = UInt32.Parse(sText, System.Globalization.NumberStyles.Integer)
+            bParsed = bParsed And UInt32.TryParse(sText, System.Globalization.NumberStyles.Integer, Nothing, m_nByteCount)
         End If
 
         sMsg = "Read Data Fields: Start Address = " + m_nStartAddress.ToString + " Byte Count = " + m_nByteCount.ToString
         transcribe(sMsg, True)
-    End Sub
+        Return bParsed
+    End Function
 
     ''' <summary>
     ''' bSuccess is only ever cleared here, so callers pass True and an earlier failure is kept.
@@ -417,9 +419,10 @@ Partial Public Class MainForm
         End If
 
         If bSuccess Then
-            readDataFields()
-
-            If m_nByteCount = 0 Then
+            If Not readDataFields() Then
+                sMsg += "Invalid Start Address or Number of Bytes"
+                bSuccess = False
+            ElseIf m_nByteCount = 0 Then
                 sMsg += "No bytes requested"
                 bSuccess = False
             ElseIf (m_nByteCount + m_nStartAddress) > m_Reader.m_nSizeBytes Then
@@ -436,7 +439,8 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Builds m_nByteCount bytes for writing or comparing. If bSuccess is already False, it returns
-    ''' a one-byte array, which callers then do not use.
+    ''' a one-byte array, which callers then do not use. A Hex pattern with a non-hex digit clears
+    ''' bSuccess.
     ''' </summary>
     Public Function generatePattern(ByRef sMsg As String, ByRef bSuccess As Boolean) As Byte()
         Dim pattern(0) As Byte
@@ -479,7 +483,11 @@ Partial Public Class MainForm
                         nStep = ((nBytesInPattern + 1) \ 2)
                         ' 8-digit values above 7FFFFFFF parse as negative numbers, but the bit
                         ' pattern and so the bytes are unchanged.
-                        Dim vs_bp As Integer = Int32.Parse(dataPatternString, System.Globalization.NumberStyles.HexNumber)
+                        Dim vs_bp As Integer = 0
+                        If Not Int32.TryParse(dataPatternString, System.Globalization.NumberStyles.HexNumber, Nothing, vs_bp) Then
+                            sMsg += "not all data is hex"
+                            bSuccess = False
+                        End If
                         If nStep > 4 Then nStep = 4     ' max of 4 bytes
                         ReDim iPattern(nStep - 1)  'converts dataPatternString into nStep bytes
                         For i As Integer = 0 To nStep - 1
@@ -573,13 +581,16 @@ Partial Public Class MainForm
             sText = "0"
         End If
         ' Checked now means the text was decimal until this click, so it is converted to hex, e.g.
-        ' "128" becomes "80". Unchecking converts back. Empty text counts as 0.
+        ' "128" becomes "80". Unchecking converts back. Empty text counts as 0, and text that is
+        ' not a number in the old base stays as typed.
         If checkBox_HexStartAddress.Checked Then
-            nValue = UInt32.Parse(sText, System.Globalization.NumberStyles.Integer)
-            textBox_StartAddress.Text = nValue.ToString("X")
+            If UInt32.TryParse(sText, System.Globalization.NumberStyles.Integer, Nothing, nValue) Then
+                textBox_StartAddress.Text = nValue.ToString("X")
+            End If
         Else
-            nValue = UInt32.Parse(sText, System.Globalization.NumberStyles.HexNumber)
-            textBox_StartAddress.Text = nValue.ToString()
+            If UInt32.TryParse(sText, System.Globalization.NumberStyles.HexNumber, Nothing, nValue) Then
+                textBox_StartAddress.Text = nValue.ToString()
+            End If
         End If
     End Sub
 
@@ -592,11 +603,13 @@ Partial Public Class MainForm
         End If
         ' Same base conversion as for the start address.
         If checkBox_HexByteCount.Checked Then
-            nValue = UInt32.Parse(sText, System.Globalization.NumberStyles.Integer)
-            textBox_ByteCount.Text = nValue.ToString("X")
+            If UInt32.TryParse(sText, System.Globalization.NumberStyles.Integer, Nothing, nValue) Then
+                textBox_ByteCount.Text = nValue.ToString("X")
+            End If
         Else
-            nValue = UInt32.Parse(sText, System.Globalization.NumberStyles.HexNumber)
-            textBox_ByteCount.Text = nValue.ToString()
+            If UInt32.TryParse(sText, System.Globalization.NumberStyles.HexNumber, Nothing, nValue) Then
+                textBox_ByteCount.Text = nValue.ToString()
+            End If
         End If
     End Sub
 
@@ -690,6 +703,7 @@ Partial Public Class MainForm
                     Dim s_msg As String = "Success writing new configuration: " + s_bp
                     transcribe(s_msg, True)
                     m_sConfig = Dk.Serial.readConfig(m_Reader, nError)  'Things like product type, family, etc. hide in m_Reader
+                    m_bKeyWasIn = False     'the key under the new code is read as if just inserted
                     readSystemState()
                     updateGUI()
                     If m_Reader.m_bFlash = True Then
@@ -726,6 +740,7 @@ Partial Public Class MainForm
             s_msg = "Keycode List complete"
             transcribe(s_msg, True)
         End If
+        frmConfig.Dispose()
     End Sub
 
     Private Sub button_ReadBP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button_ReadBP.Click
@@ -741,6 +756,7 @@ Partial Public Class MainForm
                 nBlockProtect = Dk.Serial.readBlockProtect(nError)
                 progressBar.Increment(1)
                 If nError = 0 Then
+                    m_Reader.m_nBlockProtect = nBlockProtect
                     sMsg += m_Reader.m_sBlockProtect
                     label_BlockProt.Text = "Block Prot: " + m_Reader.m_sBlockProtect
                     progressPass()
@@ -763,7 +779,7 @@ Partial Public Class MainForm
         ' The Checked changes above set m_bBPEditing through the handlers, so clear it to let the
         ' timer refresh drive the boxes again.
         m_bBPEditing = False
-        m_Reader.m_nBlockProtect = m_Reader.m_nBlockProtect
+        m_Reader.m_nBlockProtect = nBlockProtect
         transcribe(sMsg, True)
     End Sub
 
@@ -878,6 +894,9 @@ Partial Public Class MainForm
                 sMsg += "file " & sFilename & " not found"
                 bSuccess = False
             End If
+        Else
+            sMsg += "no file chosen"
+            bSuccess = False
         End If
 
         validateRdWr(sMsg, sFcn, bSuccess)
@@ -986,6 +1005,7 @@ Partial Public Class MainForm
                     progressFail()
                 End If
             Else
+                sMsg += Dk.Serial.decodeError(nError)
                 progressFail()
             End If
         Else
@@ -1079,8 +1099,9 @@ Partial Public Class MainForm
     Private Sub button_SectorErase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button_SectorErase.Click
         progressInit(2)
 
-        ' Parsed as decimal, and throws on empty or non-numeric text.
-        Dim nSectorNo As UInt32 = UInt32.Parse(textBox_SectorNo.Text)     ' Do the "sector math and check limits before erase
+        ' Parsed as decimal; empty or non-numeric text is refused below.
+        Dim nSectorNo As UInt32 = 0
+        Dim bSectorNo As Boolean = UInt32.TryParse(textBox_SectorNo.Text, nSectorNo)     ' Do the "sector math and check limits before erase
         ' e.g. sector 2 with 4096-byte sectors spans 8192..12287.
         Dim nSectorStartAddress As UInt32 = nSectorNo * m_Reader.m_nSectorSizeBytes
         Dim sMsg As String = "Sector " + nSectorNo.ToString + " starting at address " +
@@ -1088,7 +1109,10 @@ Partial Public Class MainForm
         Dim nSectorEndAddress As UInt32 = nSectorStartAddress + m_Reader.m_nSectorSizeBytes - 1
 
         ' Erase runs only if the whole sector lies inside the device.
-        If nSectorEndAddress >= m_Reader.m_nSizeBytes Then
+        If Not bSectorNo Then
+            progressHide()
+            sMsg = "Invalid sector number: " + textBox_SectorNo.Text
+        ElseIf nSectorEndAddress >= m_Reader.m_nSizeBytes Then
             progressHide()
             sMsg += "exceeded device address range"
         Else

@@ -12,6 +12,8 @@ Friend Class Driver
     Public ReadOnly Main As MainForm
     Private ReadOnly m_answers As New Queue(Of Action(Of Form))
     Private WithEvents m_answerTimer As New System.Windows.Forms.Timer With {.Interval = 50}
+    ' Mono shows the open-file dialog again with the DialogResult of its last answer.
+    Private m_answered As Form
 
     Shared Sub New()
         Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
@@ -34,7 +36,8 @@ Friend Class Driver
     Private Sub m_answerTimer_Tick(sender As Object, e As EventArgs) Handles m_answerTimer.Tick
         If m_answers.Count = 0 Then Return
         For Each f As Form In Application.OpenForms
-            If f.Modal AndAlso f.DialogResult = DialogResult.None Then
+            If f.Modal AndAlso (f.DialogResult = DialogResult.None OrElse f IsNot m_answered) Then
+                m_answered = f
                 m_answers.Dequeue()(f)
                 Return
             End If
@@ -46,6 +49,7 @@ Friend Class Driver
         For Each a As Action(Of Form) In answers
             m_answers.Enqueue(a)
         Next
+        m_answered = Nothing
         Ctl(Of Button)(Main, name).PerformClick()
         Assert.Empty(m_answers)
     End Sub

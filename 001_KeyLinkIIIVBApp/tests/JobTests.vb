@@ -99,11 +99,11 @@ Public Class JobTests
                           d.Text("label_PageSize"), d.Text("label_SizeBytes")})
             Assert.Equal(Green, Driver.Ctl(Of Label)(d.Main, "label_SizeBytes").BackColor)
 
-            ' A unique-ID code set while the key stays in shows the serial number kept since start.
+            ' A unique-ID code set while the key stays in reads the key's serial number and size.
             d.Click("button_Configure", Driver.Pick("IS5CC"))
             d.Tick()
-            Assert.Equal({"Serial No: 00 00 00 00 00 00", "Block Prot: none", "Memory: EEPROM Unique ID", "Page Size: 16 bytes"},
-                         {d.Text("label_SerialNo"), d.Text("label_BlockProt"), d.Text("label_Memory"), d.Text("label_PageSize")})
+            Assert.Equal({"Serial No: 53 54 55 42 00 01", "Block Prot: none", "Memory: EEPROM Unique ID", "Page Size: 16 bytes", "512 bytes"},
+                         {d.Text("label_SerialNo"), d.Text("label_BlockProt"), d.Text("label_Memory"), d.Text("label_PageSize"), d.Text("label_SizeBytes")})
         End Using
     End Sub
 
@@ -149,6 +149,12 @@ Public Class JobTests
             d.SetText("textBox_DataPattern", "123456789")
             d.Click("button_Write")
             Assert.Equal("Writing Dalvoza device: Too many Hex pattern bytes (8 maximum)", d.LastLine())
+            d.SetText("textBox_DataPattern", "12G4")
+            d.Click("button_Write")
+            Assert.Equal("Writing Dalvoza device: not all data is hex", d.LastLine())
+            d.SetText("textBox_StartAddress", "")
+            d.Click("button_Write")
+            Assert.Equal("Writing Dalvoza device: Invalid Start Address or Number of Bytes", d.LastLine())
 
             d.Click("button_Configure", Driver.Pick("ME5AA"))
             d.SetText("textBox_StartAddress", "1")
@@ -213,6 +219,10 @@ Public Class JobTests
             d.Click("button_FileWrite", Driver.OpenFile(path))
             Assert.Equal("File Write Dalvoza device: wrote 11 bytes from " & IO.Path.GetFileName(path) & " starting at address 0x00000020", d.LastLine())
             Assert.Equal("from a file", Encoding.ASCII.GetString(Driver.KeyBytes(32, 11)))
+            Dk.Serial.writeKey(Encoding.ASCII.GetBytes("kept"), 4, 32)
+            d.Click("button_FileWrite", Sub(f) f.Close())
+            Assert.Equal("File Write Dalvoza device: no file chosen", d.LastLine())
+            Assert.Equal("kept", Encoding.ASCII.GetString(Driver.KeyBytes(32, 4)))
         End Using
         File.Delete(path)
     End Sub
@@ -250,6 +260,9 @@ Public Class JobTests
             d.SetText("textBox_SectorNo", "4")
             d.Click("button_SectorErase")
             Assert.Equal("Sector 4 starting at address 131072 erasing 32768 bytes: exceeded device address range", d.LastLine())
+            d.SetText("textBox_SectorNo", "")
+            d.Click("button_SectorErase")
+            Assert.Equal("Invalid sector number: ", d.LastLine())
         End Using
     End Sub
 
@@ -275,6 +288,12 @@ Public Class JobTests
             d.Check("checkBox_BP0", False)
             d.Click("button_ReadBP")
             Assert.Equal({True, False, True}, {d.Checked("checkBox_BP2"), d.Checked("checkBox_BP1"), d.Checked("checkBox_BP0")})
+            ' Bits changed elsewhere are shown, and kept by the next poll.
+            Dk.Serial.writeBlockProtect(2)
+            d.Click("button_ReadBP")
+            Assert.Equal({"Reading Block Protect Bits: 0 1 0 ", "Block Prot: 0 1 0 "}, {d.LastLine(), d.Text("label_BlockProt")})
+            d.Tick()
+            Assert.Equal({False, True, False}, {d.Checked("checkBox_BP2"), d.Checked("checkBox_BP1"), d.Checked("checkBox_BP0")})
         End Using
 
         ' Until the first poll greys the group out, a non-SPI code can still ask.
@@ -309,6 +328,10 @@ Public Class JobTests
             Assert.Equal("1234", d.Text("textBox_StartAddress"))
             d.Check("checkBox_HexStartAddress", False)
             Assert.Equal("4660", d.Text("textBox_StartAddress"))
+            ' Text that is not a decimal number stays as typed.
+            d.SetText("textBox_StartAddress", "FF")
+            d.Check("checkBox_HexStartAddress", True)
+            Assert.Equal("FF", d.Text("textBox_StartAddress"))
             d.SetText("textBox_ByteCount", "")
             d.Check("checkBox_HexByteCount", True)
             Assert.Equal("0", d.Text("textBox_ByteCount"))

@@ -192,7 +192,7 @@ Public Class Serial
     End Function
 
 
-    Public Shared Function readKeyStatus(ByVal nRawStatus As UInteger) As UInteger
+    Public Shared Function readKeyStatus(ByRef nRawStatus As UInteger) As UInteger
         Dim aBuffer(2) As Byte
         Dim nError As UInteger = Dk3ReadKeyStatus(aBuffer)
         nRawStatus = aBuffer(2)
