@@ -28,7 +28,8 @@ namespace KeyLinkIIICsApp {
             m_families.Add(family);
         }
         /// <summary>
-        /// A type named "T" with families "A" and "B" gives "T (A, B)".
+        /// A type named "T" with families "A" and "B" gives "T (A, B)". With no families the header
+        /// is the name alone.
         /// </summary>
         public string getHeader() {
             string sRetValue = m_sName;
@@ -37,7 +38,7 @@ namespace KeyLinkIIICsApp {
                 sRetValue += sPrefix + family.sName;
                 sPrefix = ", ";
             }
-            return sRetValue + ")";
+            return m_families.Count > 0 ? sRetValue + ")" : sRetValue;
         }
     }
 }

@@ -57,8 +57,8 @@ namespace KeyLinkIIICsApp
 
         /// <summary>
         /// These flags mark the present/absent transitions. Firmware and config are read once when
-        /// the reader appears, and key details once when a key is inserted, not on every 500 ms
-        /// tick.
+        /// the reader appears, and key details once when a key is inserted or a new code is
+        /// written, not on every 500 ms tick.
         /// </summary>
         private bool m_bReaderWasPresent = false;
         private bool m_bKeyWasIn = false;
@@ -482,25 +482,27 @@ namespace KeyLinkIIICsApp
        
 
         /// <summary>
-        /// UInt32.Parse throws FormatException on empty or non-numeric text and OverflowException
-        /// above 0xFFFFFFFF. Nothing in this method catches either.
+        /// Empty or non-numeric text, or a value above 0xFFFFFFFF, leaves that field 0 and returns
+        /// false.
         /// </summary>
-        private void readDataFields() {
+        private bool readDataFields() {
+            bool bParsed;
             this.m_nStartAddress = 0;
             string addrStr = this.textBox_StartAddress.Text;
             if (this.checkBox_HexStartAddress.Checked) {
-                this.m_nStartAddress = UInt32.Parse(addrStr, System.Globalization.NumberStyles.HexNumber);
+                bParsed = UInt32.TryParse(addrStr, System.Globalization.NumberStyles.HexNumber, null, out this.m_nStartAddress);
             } else {
-                this.m_nStartAddress = UInt32.Parse(addrStr, System.Globalization.NumberStyles.Integer);
+                bParsed = UInt32.TryParse(addrStr, System.Globalization.NumberStyles.Integer, null, out this.m_nStartAddress);
             }
             
             this.m_nByteCount = 0;
             string byteCountStr = this.textBox_ByteCount.Text;
             if (this.checkBox_HexByteCount.Checked) {
-                this.m_nByteCount = UInt32.Parse(byteCountStr, System.Globalization.NumberStyles.HexNumber);
+                bParsed &= UInt32.TryParse(byteCountStr, System.Globalization.NumberStyles.HexNumber, null, out this.m_nByteCount);
             } else {
-                this.m_nByteCount = UInt32.Parse(byteCountStr, System.Globalization.NumberStyles.Integer);
+                bParsed &= UInt32.TryParse(byteCountStr, System.Globalization.NumberStyles.Integer, null, out this.m_nByteCount);
             }
+            return bParsed;
         }
         
         /// <summary>
@@ -520,9 +522,10 @@ namespace KeyLinkIIICsApp
             
             // validate data fields
             if (bSuccess) {
-                readDataFields();
-
-                if (this.m_nByteCount == 0) {
+                if (!readDataFields()) {
+                    sMsg = sMsg + "Invalid Start Address or Number of Bytes";
+                    bSuccess = false;
+                } else if (this.m_nByteCount == 0) {
                     sMsg = sMsg + "No bytes requested";
                     bSuccess = false;
                 } else if ((this.m_nByteCount + this.m_nStartAddress) > this.m_Reader.m_nSizeBytes) {
@@ -542,8 +545,8 @@ namespace KeyLinkIIICsApp
 
         /// <summary>
         /// Returns null when bSuccess is false on entry or the hex pattern is too long. Otherwise
-        /// it returns m_nByteCount bytes. It depends on validateRdWr having set m_nByteCount and
-        /// m_nStartAddress first.
+        /// it returns m_nByteCount bytes; a hex pattern with a non-hex digit also clears bSuccess.
+        /// It depends on validateRdWr having set m_nByteCount and m_nStartAddress first.
         /// </summary>
         private byte[] generatePattern(ref string sMsg, ref bool bSuccess) {
             byte[] bufPattern = null;
@@ -589,7 +592,11 @@ namespace KeyLinkIIICsApp
                     // HexNumber reads 8 digits with the top bit set as a negative int ("FFFFFFFF"
                     // gives -1). Only the low byte is taken on each pass, so the bytes still come
                     // out FF FF FF FF.
-                    int nPatternHex  = Int32.Parse(sPattern, System.Globalization.NumberStyles.HexNumber);
+                    int nPatternHex  = 0;
+                    if (!Int32.TryParse(sPattern, System.Globalization.NumberStyles.HexNumber, null, out nPatternHex)) {
+                        sMsg = sMsg + "not all data is hex";
+                        bSuccess = false;
+                    }
 
                     // maximum UInt32 is 0xFFFFFFFF
                     if (nPatternSize > 4) {
@@ -687,12 +694,15 @@ namespace KeyLinkIIICsApp
                 sHex = "0";
             }
             
+            // Text that is not a number in the old base stays as typed.
             if (this.checkBox_HexStartAddress.Checked) {
-                nHex = UInt32.Parse(sHex, System.Globalization.NumberStyles.Integer);
-                this.textBox_StartAddress.Text = nHex.ToString("X");
+                if (UInt32.TryParse(sHex, System.Globalization.NumberStyles.Integer, null, out nHex)) {
+                    this.textBox_StartAddress.Text = nHex.ToString("X");
+                }
             } else {
-                nHex = UInt32.Parse(sHex, System.Globalization.NumberStyles.HexNumber);
-                this.textBox_StartAddress.Text = nHex.ToString(); 
+                if (UInt32.TryParse(sHex, System.Globalization.NumberStyles.HexNumber, null, out nHex)) {
+                    this.textBox_StartAddress.Text = nHex.ToString(); 
+                }
             }
         }
 
@@ -704,11 +714,13 @@ namespace KeyLinkIIICsApp
             }
             
             if (this.checkBox_HexByteCount.Checked) {
-                nHex = UInt32.Parse(sHex, System.Globalization.NumberStyles.Integer);
-                this.textBox_ByteCount.Text = nHex.ToString("X");
+                if (UInt32.TryParse(sHex, System.Globalization.NumberStyles.Integer, null, out nHex)) {
+                    this.textBox_ByteCount.Text = nHex.ToString("X");
+                }
             } else {
-                nHex = UInt32.Parse(sHex, System.Globalization.NumberStyles.HexNumber);
-                this.textBox_ByteCount.Text = nHex.ToString();
+                if (UInt32.TryParse(sHex, System.Globalization.NumberStyles.HexNumber, null, out nHex)) {
+                    this.textBox_ByteCount.Text = nHex.ToString();
+                }
             }
         }
 
@@ -812,6 +824,8 @@ namespace KeyLinkIIICsApp
                         transcribe("Success writing new configuration: " + sProposedConfig, true);
                         this.m_sConfig =  Serial.readConfig(this.m_Reader, out nStatus);
 
+                        // The key under the new code is read as if just inserted.
+                        m_bKeyWasIn = false;
                         this.readSystemState();
                         this.updateGUI();
 
@@ -843,6 +857,7 @@ namespace KeyLinkIIICsApp
                 }
                 this.transcribe("Keycode List complete", true);
             }
+            dlgConfig.Dispose();
         }
 
 
@@ -864,6 +879,7 @@ namespace KeyLinkIIICsApp
                     // nPattern receives the call's status here; 0 means success. On failure the
                     // bits are cleared to 0 before they reach the checkboxes and the cache.
                     if (nPattern == 0) {
+                        this.m_Reader.m_nBlockProtect = nBlockProtect;
                         sMsg = sMsg + m_Reader.m_sBlockProtect;
 
                         label_BlockProt.Text = "Block Prot: " + this.m_Reader.m_sBlockProtect;
@@ -1008,11 +1024,14 @@ namespace KeyLinkIIICsApp
 
             this.progressInit(2);
 
-            this.openFileDialog_FileWrite.ShowDialog();
+            DialogResult dlrFileResult = this.openFileDialog_FileWrite.ShowDialog();
             string sPath = this.openFileDialog_FileWrite.FileName;
 
             string sFile = "file";
-            if (System.IO.File.Exists(sPath)) {
+            if (dlrFileResult != DialogResult.OK) {
+                sMsg = sMsg + "no file chosen";
+                bSuccess = false;
+            } else if (System.IO.File.Exists(sPath)) {
                 // verify we can open the file
                 System.IO.FileInfo fi = new System.IO.FileInfo(sPath);
                 nFileLength = (int) fi.Length;
@@ -1148,6 +1167,7 @@ namespace KeyLinkIIICsApp
                         progressFail();
                     }
                 } else {
+                    sMsg += Serial.decodeError(nStatus);
                     progressFail();
                 }
             } else {
@@ -1240,15 +1260,20 @@ namespace KeyLinkIIICsApp
 
         private void button_SectorErase_Click(object sender, EventArgs e) {
             this.progressInit(2);
-            // The sector number is always parsed as decimal. Sector N starts at N × sector size:
-            // with 4096-byte sectors, sector 2 covers 8192..12287.
-            UInt32 nSector = UInt32.Parse(this.textBox_SectorNo.Text);
+            // The sector number is always parsed as decimal; empty or non-numeric text is refused
+            // below. Sector N starts at N × sector size: with 4096-byte sectors, sector 2 covers
+            // 8192..12287.
+            UInt32 nSector = 0;
+            bool bSector = UInt32.TryParse(this.textBox_SectorNo.Text, out nSector);
             UInt32 nStartAddress = nSector * this.m_Reader.m_nSectorSizeBytes;
             string sMsg = "Sector " + nSector.ToString() + " starting at address " + nStartAddress.ToString() + " erasing "  + m_Reader.m_nSectorSizeBytes + " bytes: ";
             UInt32 nEndAddress = nStartAddress + this.m_Reader.m_nSectorSizeBytes - 1;
 
             // The sector is rejected if its last byte would fall at or beyond the device size.
-            if (nEndAddress >= this.m_Reader.m_nSizeBytes) {
+            if (!bSector) {
+                this.progressHide();
+                sMsg = "Invalid sector number: " + this.textBox_SectorNo.Text;
+            } else if (nEndAddress >= this.m_Reader.m_nSizeBytes) {
                 this.progressHide();
                 sMsg = sMsg + "exceeded device address range";
             } else {

@@ -16,6 +16,8 @@ namespace KeyLinkIIICsApp.Tests {
         public readonly MainForm Main;
         private readonly Queue<Action<Form>> m_answers = new Queue<Action<Form>>();
         private readonly System.Windows.Forms.Timer m_answerTimer = new System.Windows.Forms.Timer { Interval = 50 };
+        // Mono shows the open-file dialog again with the DialogResult of its last answer.
+        private Form m_answered;
 
         static Driver() {
             Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException);
@@ -41,7 +43,8 @@ namespace KeyLinkIIICsApp.Tests {
                 return;
             }
             foreach (Form f in Application.OpenForms) {
-                if (f.Modal && f.DialogResult == DialogResult.None) {
+                if (f.Modal && (f.DialogResult == DialogResult.None || f != m_answered)) {
+                    m_answered = f;
                     m_answers.Dequeue()(f);
                     return;
                 }
@@ -53,6 +56,7 @@ namespace KeyLinkIIICsApp.Tests {
             foreach (Action<Form> a in answers) {
                 m_answers.Enqueue(a);
             }
+            m_answered = null;
             Ctl<Button>(Main, name).PerformClick();
             Assert.Empty(m_answers);
         }

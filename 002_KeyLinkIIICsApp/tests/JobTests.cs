@@ -103,11 +103,11 @@ namespace KeyLinkIIICsApp.Tests {
                                      "label_Memory", "label_Voltage", "label_PageSize", "label_SizeBytes" }.Select(d.Text));
                 Assert.Equal(Green, Driver.Ctl<Label>(d.Main, "label_SizeBytes").BackColor);
 
-                // A unique-ID code set while the key stays in shows the serial number kept since start.
+                // A unique-ID code set while the key stays in reads the key's serial number and size.
                 d.Click("button_Configure", Driver.Pick("IS5CC"));
                 d.Tick();
-                Assert.Equal(new[] { "Serial No: 00 00 00 00 00 00", "Block Prot: none", "Memory: EEPROM Unique ID", "Page Size: 16 bytes" },
-                             new[] { "label_SerialNo", "label_BlockProt", "label_Memory", "label_PageSize" }.Select(d.Text));
+                Assert.Equal(new[] { "Serial No: 53 54 55 42 00 01", "Block Prot: none", "Memory: EEPROM Unique ID", "Page Size: 16 bytes", "512 bytes" },
+                             new[] { "label_SerialNo", "label_BlockProt", "label_Memory", "label_PageSize", "label_SizeBytes" }.Select(d.Text));
             }
         }
 
@@ -153,6 +153,12 @@ namespace KeyLinkIIICsApp.Tests {
                 d.SetText("textBox_DataPattern", "123456789");
                 d.Click("button_Write");
                 Assert.Equal("Writing Dalvoza device: Too many Hex pattern bytes (8 maximum)", d.LastLine());
+                d.SetText("textBox_DataPattern", "12G4");
+                d.Click("button_Write");
+                Assert.Equal("Writing Dalvoza device: not all data is hex", d.LastLine());
+                d.SetText("textBox_StartAddress", "");
+                d.Click("button_Write");
+                Assert.Equal("Writing Dalvoza device: Invalid Start Address or Number of Bytes", d.LastLine());
 
                 d.Click("button_Configure", Driver.Pick("ME5AA"));
                 d.SetText("textBox_StartAddress", "1");
@@ -217,6 +223,10 @@ namespace KeyLinkIIICsApp.Tests {
                 d.Click("button_FileWrite", Driver.OpenFile(path));
                 Assert.Equal("File Write Dalvoza device: wrote 11 bytes from " + Path.GetFileName(path) + " starting at address 0x00000020", d.LastLine());
                 Assert.Equal("from a file", Encoding.ASCII.GetString(Driver.KeyBytes(32, 11)));
+                Dk.Serial.writeKey(Encoding.ASCII.GetBytes("kept"), 4, 32);
+                d.Click("button_FileWrite", f => f.Close());
+                Assert.Equal("File Write Dalvoza device: no file chosen", d.LastLine());
+                Assert.Equal("kept", Encoding.ASCII.GetString(Driver.KeyBytes(32, 4)));
             }
             File.Delete(path);
         }
@@ -254,6 +264,9 @@ namespace KeyLinkIIICsApp.Tests {
                 d.SetText("textBox_SectorNo", "4");
                 d.Click("button_SectorErase");
                 Assert.Equal("Sector 4 starting at address 131072 erasing 32768 bytes: exceeded device address range", d.LastLine());
+                d.SetText("textBox_SectorNo", "");
+                d.Click("button_SectorErase");
+                Assert.Equal("Invalid sector number: ", d.LastLine());
             }
         }
 
@@ -313,6 +326,10 @@ namespace KeyLinkIIICsApp.Tests {
                 Assert.Equal("1234", d.Text("textBox_StartAddress"));
                 d.Check("checkBox_HexStartAddress", false);
                 Assert.Equal("4660", d.Text("textBox_StartAddress"));
+                // Text that is not a decimal number stays as typed.
+                d.SetText("textBox_StartAddress", "FF");
+                d.Check("checkBox_HexStartAddress", true);
+                Assert.Equal("FF", d.Text("textBox_StartAddress"));
                 d.SetText("textBox_ByteCount", "");
                 d.Check("checkBox_HexByteCount", true);
                 Assert.Equal("0", d.Text("textBox_ByteCount"));
