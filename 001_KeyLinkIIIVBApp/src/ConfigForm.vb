@@ -50,7 +50,6 @@ Public Class ConfigForm
                     ' Show formatted product from programmer.
                     If product.bReleased Then
                         Dim displayString As String = family.sName + " " + product.sName
-                        Dim l = displayString.Length
                         ' Pads to 32 characters so codes line up in the fixed-width Courier New
                         ' font; longer names push the code right. "AB CD" gains 27 spaces.
                         displayString = displayString.PadRight(32)

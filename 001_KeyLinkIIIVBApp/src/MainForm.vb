@@ -49,14 +49,12 @@ Partial Public Class MainForm
         ' ProgressBar.ForeColor only takes effect with visual styles off, and the blue, red and
         ' green progress states rely on it.
         Application.VisualStyleState = System.Windows.Forms.VisualStyles.VisualStyleState.NoneEnabled
-        Dim serialNo(5) As Byte
-        m_serialNo = serialNo
-        Dim nSerialNumber As UInt32 = 0
+        m_serialNo = New Byte(5) {}
+        Dim nError As UInt32 = 0
 
         m_sAppTitle = Me.Text   'this is the default MainForm application name
-        nSerialNumber = 0
         'try to open USB device
-        m_nHandle = Dk.Serial.openSerial(nSerialNumber)
+        m_nHandle = Dk.Serial.openSerial(nError)
 
         'always leave app with resting defaults in text boxes
         textBox_StartAddress.Text = "0"
@@ -75,15 +73,14 @@ Partial Public Class MainForm
         ' m_keycodes to the config dialog.
         readKeycodes()
 
-        Dim s As String = "Transcript Window:"
-        transcribe(s, True)
+        transcribe("Transcript Window:", True)
         timer.Enabled = True    'Initialize and load the Config data
     End Sub
 
     Private Sub MainForm_FormClosing(ByVal sender As System.Object, _
                               ByVal e As System.Windows.Forms.FormClosingEventArgs) _
                                Handles MyBase.FormClosing 'for Right-MouseClick "Close"
-        Dim nRC As UInt32 = Dk.Serial.closeSerial(m_nHandle)
+        Dk.Serial.closeSerial(m_nHandle)
     End Sub
 
     Private Function umax(ByVal a As UInt32, ByVal b As UInt32) As UInt32
@@ -130,7 +127,7 @@ Partial Public Class MainForm
     ''' the reader or key first appears, and key details again after setConfig writes a new code.
     ''' </summary>
     Public Sub readSystemState()
-        Dim bWasKeyIn As Boolean = False, sKeyColor As Color
+        Dim bWasKeyIn As Boolean = False, keyColor As Color
         Dim nError As UInt32 = 0
 
         m_sDllVersion = Dk.Serial.getDllVersion()
@@ -154,7 +151,7 @@ Partial Public Class MainForm
                     ' m_bKeyWasIn, so a reinserted key is read again.
                     bWasKeyIn = True
                 End If
-                sKeyColor = Color.FromArgb(227, 255, 228)
+                keyColor = Color.FromArgb(227, 255, 228)
                 Select Case m_Reader.eShape
                     Case Reader.eShapes.eDevice : pictureBox_Device.Image = My.Resources.devDevice
                     Case Reader.eShapes.ePlugShape : pictureBox_Device.Image = My.Resources.devPlug
@@ -165,7 +162,7 @@ Partial Public Class MainForm
                 End Select
             Else
                 m_bKeyWasIn = False
-                sKeyColor = Color.FromArgb(255, 227, 231)
+                keyColor = Color.FromArgb(255, 227, 231)
                 pictureBox_Device.Image = My.Resources.devReader
             End If
             If bWasKeyIn = True Then    'first time a key was present
@@ -188,12 +185,12 @@ Partial Public Class MainForm
             m_bReaderWasPresent = False
             textBox_FwVersion.BackColor = Color.FromArgb(255, 227, 231)
             label_Config.BackColor = Color.FromArgb(255, 227, 231)
-            sKeyColor = Color.FromArgb(255, 227, 231)
+            keyColor = Color.FromArgb(255, 227, 231)
             pictureBox_Device.Image = My.Resources.devNoReader
         End If
         'Color Status labels
         For Each lbl As Label In m_KeyLabelList
-            lbl.BackColor = sKeyColor
+            lbl.BackColor = keyColor
         Next
     End Sub
 
@@ -313,7 +310,7 @@ Partial Public Class MainForm
 
             ' Ceiling of nDataSize / 16, e.g. 17 bytes gives 2 lines. nDataSize > 0 here, so the
             ' subtraction cannot wrap.
-            nRecords = CType((1 + CType(nDataSize - 1, Int64) \ 16), UInt32)   'total number of lines of data
+            nRecords = 1 + (nDataSize - 1) \ 16   'total number of lines of data
             For i As UInt32 = 0 To nRecords - 1 'for each line of data 
                 Dim nRecordNo As UInt32 = i * 16
                 ' The last line may be short, e.g. 20 bytes leaves 4 on the second line.
@@ -326,9 +323,9 @@ Partial Public Class MainForm
                 For nByteNo As UInt32 = 0 To 15 ' for the 16 bytes of the line
                     If (nByteNo < nBytesThisRecord) Then
                         Dim nByte As Byte = dataBuffer(nRecordNo + nByteNo)
-                        data(nTxCount) = asciiPad(CType((nByte >> 4), Integer))  '2 hex digits 
+                        data(nTxCount) = asciiPad(nByte >> 4)  '2 hex digits 
                         nTxCount += 1
-                        data(nTxCount) = asciiPad(CType((nByte And 15), Integer))
+                        data(nTxCount) = asciiPad(nByte And 15)
                         nTxCount += 1
                         data(nTxCount) = asciiSpace(0)
                         nTxCount += 1
@@ -337,7 +334,7 @@ Partial Public Class MainForm
                         If ((nByte < 32) Or (nByte > 126)) Then
                             ascii(nByteNo) = asciiDot(0) 'add single Char to ascii
                         Else
-                            ascii(nByteNo) = CByte(nByte) 'add single Char to ascii
+                            ascii(nByteNo) = nByte 'add single Char to ascii
                         End If
                     Else
                         ' Missing bytes on a short last line are padded with spaces so the ASCII
@@ -483,33 +480,31 @@ Partial Public Class MainForm
                         nStep = ((nBytesInPattern + 1) \ 2)
                         ' 8-digit values above 7FFFFFFF parse as negative numbers, but the bit
                         ' pattern and so the bytes are unchanged.
-                        Dim vs_bp As Integer = 0
-                        If Not Int32.TryParse(dataPatternString, System.Globalization.NumberStyles.HexNumber, Nothing, vs_bp) Then
+                        Dim nPatternHex As Integer = 0
+                        If Not Int32.TryParse(dataPatternString, System.Globalization.NumberStyles.HexNumber, Nothing, nPatternHex) Then
                             sMsg += "not all data is hex"
                             bSuccess = False
                         End If
                         If nStep > 4 Then nStep = 4     ' max of 4 bytes
                         ReDim iPattern(nStep - 1)  'converts dataPatternString into nStep bytes
                         For i As Integer = 0 To nStep - 1
-                            iPattern(nStep - i - 1) = CByte(vs_bp And &HFF)
-                            vs_bp = vs_bp >> 8
+                            iPattern(nStep - i - 1) = CByte(nPatternHex And &HFF)
+                            nPatternHex = nPatternHex >> 8
                         Next
                     End If
             End Select
             'build data array to send to Target Reader
-            ReDim pattern(CType(m_nByteCount - 1, Integer))
+            ReDim pattern(m_nByteCount - 1)
             Dim iByte As Integer = 0
-            Dim bp As Byte = 0
 
             ' A text pattern repeats its ASCII bytes, e.g. "AB" over 5 bytes gives A B A B A.
-            For i As Integer = 0 To CType(m_nByteCount - 1, Integer)
+            For i As Integer = 0 To m_nByteCount - 1
                 If (iByte = 0) And bAddressPattern Then
                     ' The address text is regenerated only at the start of each group, from byte
                     ' offset i, so it matches the address of the group's first byte.
                     iPattern = System.Text.Encoding.ASCII.GetBytes((m_nStartAddress + i).ToString("X0" + nStep.ToString()))
                 End If
-                bp = iPattern(iByte)
-                pattern(i) = bp
+                pattern(i) = iPattern(iByte)
                 iByte += 1
                 If iByte >= nStep Then
                     iByte = 0
@@ -658,11 +653,11 @@ Partial Public Class MainForm
         Dim frmConfig As New ConfigForm(m_sConfig, m_keycodes)
         frmConfig.ShowDialog()
 
-        Dim s_bp As String = frmConfig.sConfig
+        Dim sProposedConfig As String = frmConfig.sConfig
         Dim result As System.Windows.Forms.DialogResult = frmConfig.DialogResult
 
         If (result = System.Windows.Forms.DialogResult.OK) Then
-            s_bp = frmConfig.sConfig
+            sProposedConfig = frmConfig.sConfig
             Dim bFromKeycodeList As Boolean = False
             Dim selProduct As Product = frmConfig.product
 
@@ -670,12 +665,12 @@ Partial Public Class MainForm
                 ' Only a code identical to the selected product's counts as coming from the list.
                 ' An edited code is written with no product details, and Nothing is passed to
                 ' setVars.
-                If (selProduct.sCode = s_bp) Then
+                If (selProduct.sCode = sProposedConfig) Then
                     bFromKeycodeList = True
                 End If
             End If
 
-            If Reader.validate(s_bp) Then   ' Validate before "set" operation
+            If Reader.validate(sProposedConfig) Then   ' Validate before "set" operation
                 Dim pproduct As Product = Nothing
                 If bFromKeycodeList Then
                     pproduct = selProduct
@@ -694,13 +689,13 @@ Partial Public Class MainForm
                     s_msg = ("     Code:").PadRight(15) + selProduct.sCode
                     transcribe(s_msg, True)
                 End If
-                m_Reader.setVars(s_bp, pproduct)
-                Dim nError As UInt32 = Dk.Serial.writeConfig(s_bp)  'check for error that may happen by "sticking it"
+                m_Reader.setVars(sProposedConfig, pproduct)
+                Dim nError As UInt32 = Dk.Serial.writeConfig(sProposedConfig)  'check for error that may happen by "sticking it"
                 If nError <> 0 Then
                     Dim s_msg As String = Dk.Serial.decodeError(nError)
                     transcribe(s_msg, True)
                 Else
-                    Dim s_msg As String = "Success writing new configuration: " + s_bp
+                    Dim s_msg As String = "Success writing new configuration: " + sProposedConfig
                     transcribe(s_msg, True)
                     m_sConfig = Dk.Serial.readConfig(m_Reader, nError)  'Things like product type, family, etc. hide in m_Reader
                     m_bKeyWasIn = False     'the key under the new code is read as if just inserted
@@ -714,9 +709,9 @@ Partial Public Class MainForm
                     End If
                 End If  'Dk.Serial.writeConfig valid config (nError <> 0)
             Else
-                Dim s_msg As String = "Invalid proposed configuration: " + s_bp
+                Dim s_msg As String = "Invalid proposed configuration: " + sProposedConfig
                 transcribe(s_msg, True)
-            End If  'Reader.validate(s_bp) is true
+            End If  'Reader.validate(sProposedConfig) is true
         ElseIf (result = System.Windows.Forms.DialogResult.Yes) Then
             Dim s_msg As String = "Keycode List:"
             transcribe(s_msg, False)
@@ -728,7 +723,6 @@ Partial Public Class MainForm
                         ' Only released products are listed.
                         If aProduct.bReleased Then
                             s_msg = "  " + pfamily.sName + " " + aProduct.sName
-                            Dim nLeft As Integer = s_msg.Length
                             ' Names are padded to 32 chars so the codes line up in the transcript.
                             s_msg = s_msg.PadRight(32)
                             s_msg += "(" + aProduct.sCode + ")"
@@ -901,7 +895,7 @@ Partial Public Class MainForm
 
         validateRdWr(sMsg, sFcn, bSuccess)
         If bSuccess Then
-            ReDim pattern(CType(nBytesFromFile - 1, Integer))
+            ReDim pattern(nBytesFromFile - 1)
 
             Try
                 Dim fs As IO.FileStream = IO.File.OpenRead(sFilename)
@@ -932,15 +926,14 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub button_Read_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button_Read.Click
-        Dim bIsHex As Boolean = True
+        Dim bSuccess As Boolean = True
         Dim sMsg As String = "Reading Dalvoza device: ", sFcn As String = "read"  'note:  sFcn allows access before Key reading
-        Dim sNoData As Byte() = System.Text.Encoding.ASCII.GetBytes(".")
+        Dim asciiDot As Byte() = System.Text.Encoding.ASCII.GetBytes(".")
 
         progressInit(3)
-        ' Here bIsHex carries the validation result from validateRdWr.
-        validateRdWr(sMsg, sFcn, bIsHex)
-        If bIsHex Then
-            Dim pattern(CType(m_nByteCount - 1, Integer)) As Byte
+        validateRdWr(sMsg, sFcn, bSuccess)
+        If bSuccess Then
+            Dim pattern(m_nByteCount - 1) As Byte
             progressBar.Increment(1)
             Dim nError As UInt32 = Dk.Serial.readKey(pattern, m_nByteCount, m_nStartAddress)
             progressBar.Increment(1)
@@ -948,13 +941,11 @@ Partial Public Class MainForm
             If checkBox_HexTranscript.Checked Then
                 dispHexData(pattern, m_nByteCount, m_nStartAddress)
             Else
-                Dim byte_reply As Byte = 0
-                For i As Integer = 0 To CType(m_nByteCount - 1, Integer)
-                    byte_reply = pattern(i)
+                For i As Integer = 0 To m_nByteCount - 1
                     ' In text mode, zero bytes are shown as dots; other bytes are decoded as ASCII
                     ' unchanged.
-                    If byte_reply = 0 Then
-                        pattern(i) = sNoData(0)
+                    If pattern(i) = 0 Then
+                        pattern(i) = asciiDot(0)
                     End If
                 Next
                 transcribe(System.Text.Encoding.ASCII.GetString(pattern), True)
@@ -981,7 +972,7 @@ Partial Public Class MainForm
         validateRdWr(sMsg, sFcn, bSuccess)
         Dim pattern() As Byte = generatePattern(sMsg, bSuccess)
         If bSuccess Then
-            ReDim data(CType(m_nByteCount - 1, Integer))
+            ReDim data(m_nByteCount - 1)
             progressBar.Increment(1)
             Dim nError As UInt32 = Dk.Serial.readKey(data, m_nByteCount, m_nStartAddress)
             progressBar.Increment(1)
@@ -990,7 +981,7 @@ Partial Public Class MainForm
                 ' i keeps its value after Exit For, so the message names the first mismatch at
                 ' m_nStartAddress + i.
                 Dim bMatch As Boolean = True, i As Integer = 0 'this lets the error code have the first failing address
-                For i = 0 To CType(m_nByteCount - 1, Integer)
+                For i = 0 To m_nByteCount - 1
                     If Not (data(i) = pattern(i)) Then
                         bMatch = False
                         Exit For
@@ -1001,7 +992,7 @@ Partial Public Class MainForm
                     sMsg += "matched expected pattern"
                     progressPass()
                 Else
-                    sMsg += "data " + data(i).ToString("X2") + " expected " + pattern(i).ToString("X2") + " at address 0x" + (i + CType(m_nStartAddress, UInt32)).ToString("X08")
+                    sMsg += "data " + data(i).ToString("X2") + " expected " + pattern(i).ToString("X2") + " at address 0x" + (i + m_nStartAddress).ToString("X08")
                     progressFail()
                 End If
             Else
@@ -1016,8 +1007,8 @@ Partial Public Class MainForm
 
     Private Sub button_WriteExtended_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button_WriteExtended.Click
         Dim asciiHexRanges As Byte() = System.Text.Encoding.ASCII.GetBytes("09AF") 'define the allowed hex value ranges
-        Dim LoNibbleLo As Byte = asciiHexRanges(0), LoNibbleHi As Byte = asciiHexRanges(1)
-        Dim HiNibbleLo As Byte = asciiHexRanges(2), HiNibbleHi As Byte = asciiHexRanges(3)
+        Dim LoNibbleLo As Byte = asciiHexRanges(e0), LoNibbleHi As Byte = asciiHexRanges(e9)
+        Dim HiNibbleLo As Byte = asciiHexRanges(eA), HiNibbleHi As Byte = asciiHexRanges(eF)
         Dim bHexData As Boolean = checkBox_HexExtendedData.Checked 'remember the state of the Hex Data checkBox
 
         readDataFields() 'ByteCount is obtained from the ByteCount field
@@ -1025,13 +1016,13 @@ Partial Public Class MainForm
         ' check fails.
         Dim nByteCountSave As UInt32 = m_nByteCount
 
-        Dim sAsciiData As Integer = textBox_ExtendedData.Text.Length, bExtendedData As Byte()
+        Dim nAsciiData As Integer = textBox_ExtendedData.Text.Length, aExtendedData As Byte()
         If bHexData Then
             ' Upper-casing means only '0'-'9' and 'A'-'F' pass the check below. A null char is
             ' appended after the digits.
-            bExtendedData = System.Text.Encoding.ASCII.GetBytes(textBox_ExtendedData.Text.ToUpper + vbNullChar)
+            aExtendedData = System.Text.Encoding.ASCII.GetBytes(textBox_ExtendedData.Text.ToUpper + vbNullChar)
         Else
-            bExtendedData = System.Text.Encoding.ASCII.GetBytes(textBox_ExtendedData.Text)
+            aExtendedData = System.Text.Encoding.ASCII.GetBytes(textBox_ExtendedData.Text)
         End If
 
         Dim sMsg As String = "Extended Write Dalvoza device: ", sFcn As String = "extended write", bSuccess As Boolean = True
@@ -1041,9 +1032,9 @@ Partial Public Class MainForm
         End If
         If bHexData Then 'Byte count set for "extended write" = number of bytes in the extended data string 
             ' Two digits per byte, rounding up, e.g. "12345" gives 3.
-            textBox_ByteCount.Text = ((sAsciiData + 1) \ 2).ToString(sByteCountFmt) 'count the null at the end
+            textBox_ByteCount.Text = ((nAsciiData + 1) \ 2).ToString(sByteCountFmt) 'count the null at the end
         Else
-            textBox_ByteCount.Text = sAsciiData.ToString(sByteCountFmt) 'Byte count set for "extended write" = lengh of extended data string
+            textBox_ByteCount.Text = nAsciiData.ToString(sByteCountFmt) 'Byte count set for "extended write" = lengh of extended data string
         End If
 
         progressInit(2)
@@ -1058,23 +1049,23 @@ Partial Public Class MainForm
             If bHexData Then 'Hex data option was set
                 Dim bIsHex As Boolean = True
                 ' Only the typed characters are checked, not the appended null.
-                For i As Integer = 0 To sAsciiData - 1
+                For i As Integer = 0 To nAsciiData - 1
                     ' A character passes if it lies in either range.
-                    If ((bExtendedData(i) < LoNibbleLo) Or (bExtendedData(i) > LoNibbleHi)) And
-                        ((bExtendedData(i) < HiNibbleLo) Or (bExtendedData(i) > HiNibbleHi)) Then
+                    If ((aExtendedData(i) < LoNibbleLo) Or (aExtendedData(i) > LoNibbleHi)) And
+                        ((aExtendedData(i) < HiNibbleLo) Or (aExtendedData(i) > HiNibbleHi)) Then
                         bIsHex = False
                         Exit For
                     End If
                 Next
                 If bIsHex Then
-                    nError = Dk.Serial.writeHexKey(bExtendedData, m_nByteCount, m_nStartAddress)
+                    nError = Dk.Serial.writeHexKey(aExtendedData, m_nByteCount, m_nStartAddress)
                 Else
                     sMsg += "not all data is hex: "
-                    nError = 23
+                    nError = Dk.Def.DK_ERROR_BAD_PARAMETERS
                     textBox_ByteCount.Text = nByteCountSave.ToString(sByteCountFmt)
                 End If
             Else
-                nError = Dk.Serial.writeKey(bExtendedData, m_nByteCount, m_nStartAddress)
+                nError = Dk.Serial.writeKey(aExtendedData, m_nByteCount, m_nStartAddress)
             End If
             progressBar.Increment(1)
 
@@ -1083,8 +1074,8 @@ Partial Public Class MainForm
                 sBytes = " hex nibbles"
             End If
             If nError = 0 Then
-                ' sAsciiData counts characters, so in hex mode this reports nibbles, not bytes.
-                sMsg += "wrote " + sAsciiData.ToString() + sBytes + " from Extended Data starting at address 0x" + m_nStartAddress.ToString("X08")
+                ' nAsciiData counts characters, so in hex mode this reports nibbles, not bytes.
+                sMsg += "wrote " + nAsciiData.ToString() + sBytes + " from Extended Data starting at address 0x" + m_nStartAddress.ToString("X08")
                 progressPass()
             Else
                 sMsg += Dk.Serial.decodeError(nError)
@@ -1149,8 +1140,7 @@ Partial Public Class MainForm
 
     Private Sub button_ScreenErase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button_ScreenErase.Click
         transcript.Clear()
-        Dim s As String = "Transcript Window:"
-        transcribe(s, True)    'Special case for erase
+        transcribe("Transcript Window:", True)    'Special case for erase
         progressHide()
     End Sub
 
@@ -1171,9 +1161,7 @@ Partial Public Class MainForm
 
         While xmlRdr.Read()
             If xmlRdr.NodeType = XmlNodeType.Element Then
-                Dim s_tag As String = xmlRdr.Name
-
-                Select Case s_tag
+                Select Case xmlRdr.Name
                     Case "keycodes" 'do nothing
                     Case "keytype"
                         ' A keytype without a name attribute is skipped, so its families are added

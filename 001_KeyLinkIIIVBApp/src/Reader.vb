@@ -107,22 +107,22 @@ Public Class Reader
             ' Two bits give "b1 b0 " and three give "b2 b1 b0 ", always with a trailing space.
             ' With two bits, 6 becomes 2 and "1 0 "; with three bits, 5 gives "1 0 1 ".
             If m_nBpBitCount = 2 Then
-                p_nBlockProtect = CType(value And 3, UInt32)
+                p_nBlockProtect = value And 3UI
                 m_sBlockProtect = ""
             Else
-                p_nBlockProtect = CType(value And 7, UInt32)
-                If (p_nBlockProtect And (CType(4, UInt32))) = (CType(4, UInt32)) Then
+                p_nBlockProtect = value And 7UI
+                If (p_nBlockProtect And 4UI) = 4UI Then
                     m_sBlockProtect = "1 "
                 Else
                     m_sBlockProtect = "0 "
                 End If
             End If
-            If (p_nBlockProtect And (CType(2, UInt32))) = (CType(2, UInt32)) Then
+            If (p_nBlockProtect And 2UI) = 2UI Then
                 m_sBlockProtect += "1 "
             Else
                 m_sBlockProtect += "0 "
             End If
-            If (p_nBlockProtect And (CType(1, UInt32))) = (CType(1, UInt32)) Then
+            If (p_nBlockProtect And 1UI) = 1UI Then
                 m_sBlockProtect += "1 "
             Else
                 m_sBlockProtect += "0 "
@@ -221,7 +221,7 @@ Public Class Reader
             Dim nSizeBase As UInt32 = 128
             If m_cSize >= "A" And m_cSize <= "Z" Then
                 For i = 0 To (Asc(m_cSize) - Asc("A")) - 1
-                    nSizeBase *= CType(2, UInt32)
+                    nSizeBase *= 2UI
                 Next
             Else
                 nSizeBase = 0
@@ -266,8 +266,7 @@ Public Class Reader
             m_product = product
             ' A null product clears m_product but leaves the earlier shape in place.
             If Not IsNothing(product) Then
-                Dim sShapeLine As String = product.family.sShape
-                setShape(sShapeLine)
+                setShape(product.family.sShape)
             End If
         End If
 

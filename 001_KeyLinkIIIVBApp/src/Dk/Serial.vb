@@ -70,7 +70,7 @@ Public Class Serial
         Dim sRetValue As String = ""
         ' Bounds are inclusive, so this is 17 bytes. The whole buffer is decoded, so unused bytes
         ' stay in the string as NUL characters.
-        Dim aBuffer(16) As Byte
+        Dim aBuffer(Def.DLL_VERSION_LENGTH) As Byte
         Dim nError As UInteger = Dk3GetDLLVersion(aBuffer)
         If nError = 0 Then
             sRetValue = System.Text.Encoding.ASCII.GetString(aBuffer)
@@ -82,8 +82,7 @@ Public Class Serial
         Return Dk3IsKeyInserted()
     End Function
     Public Shared Function isReaderReady() As UInteger
-        Dim nReturn As UInteger = DkIsReaderReady()
-        Return nReturn
+        Return DkIsReaderReady()
     End Function
     ''' <summary>
     ''' The handle is valid only when nErrorCode is 0. Callers must check it before using the
@@ -146,7 +145,7 @@ Public Class Serial
         Dim sRetValue As String = ""
         ' This is a 257-byte buffer decoded in full, so trailing NUL characters remain in the
         ' returned string.
-        Dim aBuffer(256) As Byte
+        Dim aBuffer(Def.FW_VERSION_LENGTH) As Byte
         nErrorCode = Dk3ReadFWRev(aBuffer)
         If nErrorCode = 0 Then
             sRetValue = System.Text.Encoding.ASCII.GetString(aBuffer)
@@ -162,7 +161,7 @@ Public Class Serial
         Dim nCycles As UInteger = 0
         Dim nError As UInteger = 0
         If buffer.Length <> nSize Then
-            nError = 23
+            nError = Def.DK_ERROR_BAD_PARAMETERS
         Else
             nError = Dk3ReadKey(buffer, nSize, nOffset, nCycles)
         End If
