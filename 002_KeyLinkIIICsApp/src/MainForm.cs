@@ -140,7 +140,7 @@ namespace KeyLinkIIICsApp
         }
 
         private void MainForm_FormClosing(object sender, FormClosingEventArgs e) {
-            UInt32 nStatus =  Serial.closeSerial(this.m_nHandle);
+            Serial.closeSerial(this.m_nHandle);
         }
 
         /// <summary>
@@ -569,12 +569,12 @@ namespace KeyLinkIIICsApp
             if (bSuccess) {
                 byte[] bufPatternPrefix = Encoding.ASCII.GetBytes(sPattern);
 
-                bool bOfs = false;
+                bool bAddressPattern = false;
 
                 if (nPatternLength == 0) {
                     // special case where nothing is in the Pattern, send address instead
 
-                    bOfs = true;
+                    bAddressPattern = true;
 
                     if (this.m_Reader.m_nSizeBytes > 65536) {
                         // 0xFFFFFF+1 bytes
@@ -616,17 +616,15 @@ namespace KeyLinkIIICsApp
 
                 // convert pattern to byte array
                 int nPatternPosition = 0;
-                byte symD = 0x00;
                 for (UInt32 i = 0; i < m_nByteCount; i++) {
                     // In address mode, each cycle writes its own address as ASCII hex. For
                     // example, start 0x10 with width 2 gives "10", "12", "14"…
-                    if ((nPatternPosition == 0) && (bOfs)) {
+                    if ((nPatternPosition == 0) && (bAddressPattern)) {
                         // special case handled here
                         bufPatternPrefix = Encoding.ASCII.GetBytes((this.m_nStartAddress + i).ToString("X0" + nPatternSize.ToString()));
                     }
 
-                    symD = bufPatternPrefix[nPatternPosition];
-                    bufPattern[i] = symD;
+                    bufPattern[i] = bufPatternPrefix[nPatternPosition];
                     
                     nPatternPosition++;
                     if (nPatternPosition == nPatternSize) {
@@ -846,7 +844,6 @@ namespace KeyLinkIIICsApp
                             // Products not marked released are left out.
                             if (product.bReleased) {
                                 string sProd = "  " + family.sName + " " + product.sName;
-                                int nLen = sProd.Length;
                                 // Padding to 32 characters lines up the codes in one column.
                                 sProd = sProd.PadRight(32) + "(" + product.sCode + ")";
 
@@ -864,7 +861,7 @@ namespace KeyLinkIIICsApp
         private void button_ReadBP_Click(object sender, EventArgs e) {
             this.progressInit(2);
 
-            UInt32 nPattern = 0;
+            UInt32 nStatus = 0;
             m_bIsReaderPresent = (Dk.Serial.isReaderReady() == 0);
 
             UInt32 nBlockProtect = 0;
@@ -873,12 +870,12 @@ namespace KeyLinkIIICsApp
             if (isReaderAndKeyPresent(ref sMsg)) {
                 if (this.m_Reader.m_bSPI) {
                     this.progressBar.Increment(1);
-                    nBlockProtect = Dk.Serial.readBlockProtect(out nPattern);
+                    nBlockProtect = Dk.Serial.readBlockProtect(out nStatus);
                     this.progressBar.Increment(1);
 
-                    // nPattern receives the call's status here; 0 means success. On failure the
-                    // bits are cleared to 0 before they reach the checkboxes and the cache.
-                    if (nPattern == 0) {
+                    // On failure the bits are cleared to 0 before they reach the checkboxes and the
+                    // cache.
+                    if (nStatus == 0) {
                         this.m_Reader.m_nBlockProtect = nBlockProtect;
                         sMsg = sMsg + m_Reader.m_sBlockProtect;
 
@@ -887,7 +884,7 @@ namespace KeyLinkIIICsApp
                     } else {
                         nBlockProtect = 0;
 
-                        sMsg = sMsg + Serial.decodeError(nPattern);
+                        sMsg = sMsg + Serial.decodeError(nStatus);
                         progressFail();
                     }
                 } else {
@@ -1097,11 +1094,9 @@ namespace KeyLinkIIICsApp
                 if (checkBox_HexTranscript.Checked) {
                     this.dispHexData(bufData, m_nByteCount, m_nStartAddress);
                 } else {
-                    byte symD = 0x00;
                     for (UInt32 i = 0; i < m_nByteCount; i++) {
-                        symD = bufData[i];
                         // NUL bytes are replaced with '.' in the text transcript.
-                        if (symD == 0x00) {
+                        if (bufData[i] == 0x00) {
                             bufData[i] = bufPeriod[0];
                         }
                     }

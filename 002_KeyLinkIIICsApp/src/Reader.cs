@@ -290,8 +290,7 @@ namespace KeyLinkIIICsApp {
                 m_bIsConfigured = true;
                 m_product = product;
                 if( product != null ) {
-                    string    s = product.family.sShape;
-                    setShape(s);
+                    setShape(product.family.sShape);
                 }
             }
         }
